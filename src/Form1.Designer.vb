@@ -268,7 +268,7 @@ Partial Class Form1
         '
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"Smart200", "S7-1200"})
+        Me.ComboBox1.Items.AddRange(New Object() {"Smart200", "S7-1200", "S7-1500"})
         Me.ComboBox1.Location = New System.Drawing.Point(65, 15)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(110, 20)
