@@ -52,6 +52,7 @@ Module FormDriver
     Function StartMainForm() As SiemensPLCSelector.Form1
         ' The workers' completions come back through this thread's message queue, as in the program.
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        SiemensPLCSelector.My.MyProject.Forms.Form1 = Nothing
         Dim main = SiemensPLCSelector.My.MyProject.Forms.Form1
         Dim shown = Drive(Sub()
                               main.Show()
