@@ -22,28 +22,32 @@ Module FormDriver
         Return done()
     End Function
 
-    ' Runs action while a timer answers what opens: each message box is read and closed, and the
+    ' Runs action while timers answer what opens: each message box is read and closed, and the
     ' first other modal dialog is handed to dialogAction. Returns the messages shown.
     Function Drive(action As Action, Optional dialogAction As Action(Of Form) = Nothing) As List(Of String)
         Dim shown As New List(Of String)
         Dim closer As New Timer With {.Interval = 50}
+        Dim dialogTimer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
-                                    For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
-                                        If f.GetType().Name = "MessageBoxForm" Then
-                                            shown.Add(CStr(MessageText.GetValue(f)))
-                                            f.Close()
-                                        ElseIf f.Modal AndAlso dialogAction IsNot Nothing Then
-                                            Dim act = dialogAction
-                                            dialogAction = Nothing
-                                            act(f)
-                                        End If
+                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "MessageBoxForm").ToArray()
+                                        shown.Add(CStr(MessageText.GetValue(f)))
+                                        f.Close()
                                     Next
                                 End Sub
+        AddHandler dialogTimer.Tick, Sub()
+                                         Dim dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.Modal AndAlso o.GetType().Name <> "MessageBoxForm")
+                                         If dialog IsNot Nothing AndAlso dialogAction IsNot Nothing Then
+                                             dialogTimer.Stop()
+                                             dialogAction(dialog)
+                                         End If
+                                     End Sub
         closer.Start()
+        dialogTimer.Start()
         Try
             action()
         Finally
             closer.Dispose()
+            dialogTimer.Dispose()
         End Try
         Return shown
     End Function
@@ -62,6 +66,15 @@ Module FormDriver
         Assert.Empty(shown)
         Return main
     End Function
+
+    ' Disposes the forms that a test made, so that none is left to the finalizers at exit.
+    Sub Finish()
+        With SiemensPLCSelector.My.MyProject.Forms
+            .Form1 = Nothing : .AISetDlg = Nothing : .Form_ZhuCe = Nothing : .Form_About = Nothing : .Form_UpdateDB = Nothing
+        End With
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     ' Enters the needs, starts the selection and waits for its result. Returns the messages shown.
     Function Search(main As SiemensPLCSelector.Form1, plc As Integer, board As Integer, di As Integer, dout As Integer, ao As Integer, Optional tc As Integer = 0, Optional rtd As Integer = 0, Optional u As Integer = 0, Optional i As Integer = 0, Optional margin As Integer = 0) As List(Of String)

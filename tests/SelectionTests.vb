@@ -2,13 +2,18 @@ Imports SiemensPLCSelector.ModuleVar
 
 ' Expected results are worked out by hand from the catalogue's rows (src/SiemensPLC.db).
 Public Class SelectionTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Finish()
+    End Sub
+
     <Fact>
     Public Sub SearchPrintsTheCheapestConfiguration()
         Dim main = StartMainForm()
         Assert.Empty(Search(main, 0, 0, 10, 6, 0))
         Assert.Contains("所需DI：10 所需DO：6", main.TextBox_Result.Text)
         Assert.Equal("1050: 6ES7288-1CR40-0AA0 x1", Result(main))
-        main.Close()
     End Sub
 
     <Fact>
@@ -37,7 +42,6 @@ Public Class SelectionTests
               End Sub)
         Assert.Contains("所需AI：5 所需TC：1 所需RTD：1 所需I：1 所需U：2", main.TextBox_Result.Text)
         Assert.Equal("4500: 6ES7288-1ST20-0AA0 x1, 6ES7288-3AE04-0AA0 x1, 6ES7288-3AR02-0AA0 x1, 6ES7288-3AT04-0AA0 x1", Result(main))
-        main.Close()
     End Sub
 
     <Fact>
@@ -52,7 +56,6 @@ Public Class SelectionTests
               End Sub)
         Assert.False(RunEn)
         Assert.InRange(SavePeiZhi_Num, 0, fullCount - 1)
-        main.Close()
     End Sub
 
     <Fact>
@@ -61,7 +64,6 @@ Public Class SelectionTests
         Search(main, 0, 0, 10, 3, 1, tc:=1, u:=1, margin:=15)
         ' 11.5 -> 12, 3.45 -> 4, each analog kind 1.15 -> 2, so AI 4 where the total alone would give 3.
         Assert.Contains("所需DI：12 所需DO：4 所需AI：4 所需TC：2 所需RTD：0 所需I：0 所需U：2 所需AO：2", main.TextBox_Result.Text)
-        main.Close()
     End Sub
 
     <Fact>
@@ -73,7 +75,6 @@ Public Class SelectionTests
         ' With 2 AO, an AM06 (4 AI, 2 AO) replaces the second AE04 and an AQ02.
         Search(main, 0, 0, 0, 0, 2, u:=3, i:=3)
         Assert.Equal("3750: 6ES7288-1ST20-0AA0 x1, 6ES7288-3AE04-0AA0 x1, 6ES7288-3AM06-0AA0 x1", Result(main))
-        main.Close()
     End Sub
 
     <Fact>
@@ -88,7 +89,6 @@ Public Class SelectionTests
         ' The CR40 takes no board: CR40 + SB DT04 (1350) is not allowed.
         Search(main, 0, 1, 26, 14, 0)
         Assert.Equal("1900: 6ES7288-1ST40-0AA0 x1, 6ES7288-5DT04-0AA0 x1", Result(main))
-        main.Close()
     End Sub
 
     <Fact>
@@ -97,7 +97,6 @@ Public Class SelectionTests
         Assert.Equal("S7-1500", main.ComboBox1.Items(2))
         Search(main, 2, 0, 20, 10, 0)
         Assert.Equal("11800: 6ES7511-1AK02-0AB0 x1, 6ES7521-1BL00-0AB0 x1, 6ES7522-1BH01-0AB0 x1", Result(main))
-        main.Close()
     End Sub
 
     <Fact>
@@ -140,6 +139,5 @@ Public Class SelectionTests
         Assert.Equal(99, Settings().DI_Need_Num)
         Assert.Empty(Search(main, 0, 0, 30, 10, 0))
         Assert.Equal(30, Settings().DI_Need_Num)
-        main.Close()
     End Sub
 End Class

@@ -1,6 +1,12 @@
 Imports SiemensPLCSelector.ModuleVar
 
 Public Class StartTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Finish()
+    End Sub
+
     <Fact>
     Public Sub StartReadsTheCatalogueAndRestoresTheSavedNeeds()
         Dim s = Settings()
@@ -15,6 +21,5 @@ Public Class StartTests
         Assert.Equal({12D, 7D, 4D, 2D, 10D, 20D, 30D, 40D}, {main.NUD_DI.Value, main.NUD_DO.Value, main.NUD_AI.Value, main.NUD_AO.Value, main.NUD_DIYuLiang.Value, main.NUD_DOYuLiang.Value, main.NUD_AIYuLiang.Value, main.NUD_AOYuLiang.Value})
         Assert.Equal(6, SmartCPU.Length)
         Assert.True(Pump(Function() main.ToolStripStatusLabel4.Text = "未注册！"))
-        main.Close()
     End Sub
 End Class
