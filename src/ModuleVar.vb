@@ -152,9 +152,9 @@ Module ModuleVar
         SeekNeed = need
         SeekBase = New Integer(7) {}
         SeekUsed = 0
-        For s = 0 To UBound(TempModule)
+        'CPU 和信号板；其余槽位是上一次规则检查留下的
+        For s = 0 To 1
             AddPoints(SeekBase, TempModule(s), TempModuleNum(s))
-            If s >= 2 Then SeekUsed += TempModuleNum(s)
         Next
         '已无需补充时不存方案，调用者只检查 CPU 和信号板
         If Covers(SeekBase, need) Then Return

@@ -83,9 +83,9 @@ Public Class SelectionTests
         ' The 1211C takes no signal module, so without a board the 1212C is needed.
         Search(main, 1, 0, 10, 4, 0)
         Assert.Equal("2850: 6ES7212-1AE40-0XB0 x1, 6ES7221-1BF32-0XB0 x1", Result(main))
-        ' The board pass: the 1211C with a DI board is cheapest.
-        Search(main, 1, 1, 10, 4, 0)
-        Assert.Equal("2130: 6ES7211-1AE40-0XB0 x1, 6ES7221-3BD30-0XB0 x1", Result(main))
+        ' The board pass after a pass with modules: the 1212C with a DI/DQ board and an RTD module.
+        Search(main, 1, 1, 10, 4, 0, rtd:=2, u:=1)
+        Assert.Equal("4750: 6ES7212-1AE40-0XB0 x1, 6ES7223-0BD30-0XB0 x1, 6ES7231-5PD32-0XB0 x1", Result(main))
         ' The CR40 takes no board: CR40 + SB DT04 (1350) is not allowed.
         Search(main, 0, 1, 26, 14, 0)
         Assert.Equal("1900: 6ES7288-1ST40-0AA0 x1, 6ES7288-5DT04-0AA0 x1", Result(main))
