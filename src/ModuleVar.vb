@@ -222,10 +222,15 @@ Module ModuleVar
                 If stillCovers Then Return
             End If
         Next
+        SaveRow(save, saveNum, count, SeekWork, SeekWorkNum)
+    End Sub
+
+    '存入下一行，缓冲区满时舍去
+    Private Sub SaveRow(save(,) As ModuleStruct, saveNum(,) As Integer, ByRef count As Integer, modules() As ModuleStruct, nums() As Integer)
         If count > UBound(save, 1) Then Return
-        For s = 0 To UBound(SeekWork)
-            save(count, s) = SeekWork(s)
-            saveNum(count, s) = SeekWorkNum(s)
+        For s = 0 To UBound(modules)
+            save(count, s) = modules(s)
+            saveNum(count, s) = nums(s)
         Next
         count += 1
     End Sub
@@ -285,14 +290,7 @@ Module ModuleVar
         If TempModuleNum(1) > 0 And cpu.MaxSB < 1 Then Return
         'CPU 最大点数
         If total(0) + total(1) > cpu.MaxDIDONum Or total(2) + total(7) > cpu.MaxAIAONum Then Return
-
-        If SavePeiZhi_Num <= UBound(SavePeiZhi, 1) Then
-            For s = 0 To UBound(TempModule)
-                SavePeiZhi(SavePeiZhi_Num, s) = TempModule(s)
-                SaveModuleNum(SavePeiZhi_Num, s) = TempModuleNum(s)
-            Next
-            SavePeiZhi_Num += 1
-        End If
+        SaveRow(SavePeiZhi, SaveModuleNum, SavePeiZhi_Num, TempModule, TempModuleNum)
     End Sub
 
     '点数顺序：DI、DO、AI、TC、RTD、U、I、AO
