@@ -39,8 +39,7 @@ Public Class Form1
 
         '当前版本号
         CurrentVersion = "191102"
-        ' The version check starts at load and repeats on each timer tick until a version number
-        ' is found.
+        ' The version check starts at load and repeats on each timer tick until a page is read.
         Timer_CheckVersion.Start()
     End Sub
 
@@ -49,6 +48,11 @@ Public Class Form1
 
 
     Private Sub Btn_StartXuanXing_Click(sender As Object, e As EventArgs) Handles Btn_StartXuanXing.Click
+        ' A running search keeps its needs, its result arrays and the text box.
+        If BgW_PeiZhi.IsBusy Then
+            MessageBox.Show("程序正在运行！")
+            Exit Sub
+        End If
         '载入全局变量参数
         UserPLCType = ComboBox1.SelectedIndex
         If ComboBox2.SelectedIndex = 0 Then
@@ -116,10 +120,6 @@ Public Class Form1
         ReDim SavePeiZhi(5000, 30)
         ReDim SaveModuleNum(5000, 30)
         SavePeiZhi_Num = 0
-        If BgW_PeiZhi.IsBusy Then
-            MessageBox.Show("程序正在运行！")
-            Exit Sub
-        End If
         BgW_PeiZhi.RunWorkerAsync()
     End Sub
 
@@ -351,8 +351,13 @@ Public Class Form1
             SqlCon.Close()
 
         Catch ex As Exception
-            SqlTransaction.Rollback()
+            If SqlTransaction IsNot Nothing Then SqlTransaction.Rollback()
             MessageBox.Show(ex.ToString())
+            ' The completion handler sees the failure in e.Error.
+            Throw
+        Finally
+            If SqlReader IsNot Nothing Then SqlReader.Close()
+            SqlCon.Close()
         End Try
         SqlCmd = Nothing
         SqlCon = Nothing
@@ -364,10 +369,12 @@ Public Class Form1
     End Sub
 
     Private Sub BgW_ReadDB_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgW_ReadDB.RunWorkerCompleted
-        TextBox_Result.AppendText("数据库加载完成！" + vbCrLf)
+        If e.Error Is Nothing Then
+            TextBox_Result.AppendText("数据库加载完成！" + vbCrLf)
 
-        ' SysInit runs only after every table has been read into memory.
-        SysInit()
+            ' SysInit runs only after every table has been read into memory.
+            SysInit()
+        End If
         If DebugMode = True Then
             TextBox_Result.AppendText(DebugStr + vbCrLf)
 
@@ -927,6 +934,8 @@ Public Class Form1
 
 
         Catch ex As Exception
+        Finally
+            If hwresponse IsNot Nothing Then hwresponse.Close()
         End Try
 
     End Sub
@@ -942,6 +951,8 @@ Public Class Form1
 
         '检查网页是否正常
         If UBound(URLContent) >= 2 Then
+            ' A page that was read ends the checks, before any message box can wait for the user.
+            Timer_CheckVersion.Stop()
             '版本号
             pattern = "\bLastVer:\d*\b"
             ExpReg = New Regex(pattern)
@@ -949,15 +960,13 @@ Public Class Form1
                 myreg_Match = Regex.Match(URLContent(0), pattern)
                 Temp = myreg_Match.Value
                 MessageBox.Show(Temp)
-                ' Takes the digits from the "LastVer:" match. The timer stops only when a number
-                ' is found, so otherwise the check repeats on every tick.
+                ' Takes the digits from the "LastVer:" match.
                 pattern = "\b\d+\b"
                 ExpReg = New Regex(pattern)
                 If Regex.IsMatch(Temp, pattern) = True Then
                     myreg_Match = Regex.Match(Temp, pattern)
                     Temp = myreg_Match.Value
                     LastVersion = Temp
-                    Timer_CheckVersion.Stop()
                 End If
                 MessageBox.Show("找到新版本信息！" + LastVersion)
             Else

@@ -14,6 +14,16 @@ Public Class SelectionTests
         Assert.Empty(Search(main, 0, 0, 10, 6, 0))
         Assert.Contains("所需DI：10 所需DO：6", main.TextBox_Result.Text)
         Assert.Equal("1050: 6ES7288-1CR40-0AA0 x1", Result(main))
+        ' A second click while the search runs is refused and leaves that search as it is.
+        Dim shown = Drive(Sub()
+                              main.Btn_StartXuanXing.PerformClick()
+                              main.NUD_DI.Value = 0
+                              main.Btn_StartXuanXing.PerformClick()
+                              Assert.True(Pump(Function() Not main.BgW_PeiZhi.IsBusy))
+                          End Sub)
+        Assert.Equal({"程序正在运行！"}, shown)
+        Assert.Contains("所需DI：10 所需DO：6", main.TextBox_Result.Text)
+        Assert.Equal("1050: 6ES7288-1CR40-0AA0 x1", Result(main))
     End Sub
 
     <Fact>

@@ -54,12 +54,12 @@ Public Class VersionTests
     End Sub
 
     <Fact>
-    Public Sub PageWithoutLastVerKeepsTheTimerRunning()
+    Public Sub PageWithoutLastVerStopsTheTimer()
         Dim main = StartMainForm()
         Dim shown = Check(main, "[PLC]" & vbLf & "Version 191201" & vbLf & "https://download.example/a" & vbLf & "PassWord:1" & vbLf & "[/PLC]")
         Assert.Equal({"未找到新版本信息！"}, shown)
         Assert.Equal("0", LastVersion)
-        Assert.True(main.Timer_CheckVersion.Enabled)
+        Assert.False(main.Timer_CheckVersion.Enabled)
     End Sub
 
     <Fact>
