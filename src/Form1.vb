@@ -926,7 +926,6 @@ Public Class Form1
                         End If
                         URLContent(ReadUrlContent) = strbuff
                         ReadUrlContent = ReadUrlContent + 1
-                        strbuff = ""
                     End If
                 End If
             End While
@@ -944,7 +943,6 @@ Public Class Form1
 
         Dim Temp As String
         Dim pattern As String = "\bLastVer:\d*\b"
-        Dim ExpReg As Regex = New Regex(pattern)
         Dim myreg_Match As System.Text.RegularExpressions.Match
 
         Temp = ""
@@ -954,15 +952,12 @@ Public Class Form1
             ' A page that was read ends the checks, before any message box can wait for the user.
             Timer_CheckVersion.Stop()
             '版本号
-            pattern = "\bLastVer:\d*\b"
-            ExpReg = New Regex(pattern)
             If Regex.IsMatch(URLContent(0), pattern) = True Then
                 myreg_Match = Regex.Match(URLContent(0), pattern)
                 Temp = myreg_Match.Value
                 MessageBox.Show(Temp)
                 ' Takes the digits from the "LastVer:" match.
                 pattern = "\b\d+\b"
-                ExpReg = New Regex(pattern)
                 If Regex.IsMatch(Temp, pattern) = True Then
                     myreg_Match = Regex.Match(Temp, pattern)
                     Temp = myreg_Match.Value
@@ -975,7 +970,6 @@ Public Class Form1
             End If
             'URL
             pattern = "\bhttps:\/\/[0-9a-zA-Z./]*\b"
-            ExpReg = New Regex(pattern)
 
             If Regex.IsMatch(URLContent(1), pattern) = True Then
                 myreg_Match = Regex.Match(URLContent(1), pattern)
@@ -987,7 +981,6 @@ Public Class Form1
 
             'Password
             pattern = "\bPassWord:[0-9a-zA-Z]*\b"
-            ExpReg = New Regex(pattern)
 
             If Regex.IsMatch(URLContent(2), pattern) = True Then
                 myreg_Match = Regex.Match(URLContent(2), pattern)
@@ -995,7 +988,6 @@ Public Class Form1
                 ' Only an all-digit value after the colon matches \b\d+\b. In any other case
                 ' UpdatePassword keeps its previous value.
                 pattern = "\b\d+\b"
-                ExpReg = New Regex(pattern)
                 If Regex.IsMatch(Temp, pattern) = True Then
                     myreg_Match = Regex.Match(Temp, pattern)
                     Temp = myreg_Match.Value
