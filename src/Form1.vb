@@ -671,7 +671,7 @@ Public Class Form1
     End Sub
 
     Private Sub BgW_PeiZhi_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgW_PeiZhi.RunWorkerCompleted
-        Dim TotalPrince As Integer = 0
+        Dim TotalPrice As Integer = 0
         ' Starts at 1000000. A scheme whose total is at or above this value never becomes the
         ' lowest price and is never printed.
         Dim LowPrice As Integer = 1000000
@@ -687,18 +687,17 @@ Public Class Form1
         End If
 
 
-        LowPrice = 1000000
         ' Schemes are stored from index 0 with no gaps. The first row with no CPU name marks the
         ' end, even if SavePeiZhi_Num is larger.
         For j = 0 To Math.Max(SavePeiZhi_Num - 1, 0)
             If SavePeiZhi(j, 0).Name Is Nothing Then
                 Exit For
             End If
-            TotalPrince = 0
+            TotalPrice = 0
             For k = 0 To UBound(SavePeiZhi, 2)
-                TotalPrince = TotalPrince + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
+                TotalPrice = TotalPrice + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
             Next
-            LowPrice = Math.Min(TotalPrince, LowPrice)
+            LowPrice = Math.Min(TotalPrice, LowPrice)
         Next
         If DebugMode = True Then
             TextBox_Result.AppendText(LowPrice.ToString + vbCrLf)
@@ -709,12 +708,12 @@ Public Class Form1
             End If
 
             If DebugMode = True Then
-                TotalPrince = 0
+                TotalPrice = 0
                 For k = 0 To UBound(SavePeiZhi, 2)
-                    TotalPrince = TotalPrince + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
+                    TotalPrice = TotalPrice + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
                 Next
 
-                TextBox_Result.AppendText("配置方案" + j.ToString() + " 参考价：" + TotalPrince.ToString() + vbCrLf)
+                TextBox_Result.AppendText("配置方案" + j.ToString() + " 参考价：" + TotalPrice.ToString() + vbCrLf)
                 For k = 0 To UBound(SavePeiZhi, 2)
                     If Not (SavePeiZhi(j, k).Name Is Nothing) And SaveModuleNum(j, k) > 0 Then
                         TextBox_Result.AppendText("序号：" + k.ToString() + " 名称：" + SavePeiZhi(j, k).Name.PadRight(20) + "(" & SavePeiZhi(j, k).DINum & "DI " & SavePeiZhi(j, k).DONum & "DO " & SavePeiZhi(j, k).AINum & "AI " & SavePeiZhi(j, k).AONum & "AO) 订货号：" + SavePeiZhi(j, k).OrderID + " 数量：" + SaveModuleNum(j, k).ToString() + " 参考单价：" + SavePeiZhi(j, k).Price.ToString() + vbCrLf)
@@ -724,15 +723,15 @@ Public Class Form1
                 TextBox_Result.AppendText(vbCrLf)
             End If
 
-            TotalPrince = 0
+            TotalPrice = 0
             For k = 0 To UBound(SavePeiZhi, 2)
-                TotalPrince = TotalPrince + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
+                TotalPrice = TotalPrice + SavePeiZhi(j, k).Price * SaveModuleNum(j, k)
             Next
 
             ' Every scheme whose total equals the lowest price is printed. Outside debug mode, the
             ' Exit For below stops after the first one.
-            If TotalPrince = LowPrice Then
-                TextBox_Result.AppendText("参考配置方案  参考价：" + TotalPrince.ToString() + vbCrLf)
+            If TotalPrice = LowPrice Then
+                TextBox_Result.AppendText("参考配置方案  参考价：" + TotalPrice.ToString() + vbCrLf)
                 For k = 0 To UBound(SavePeiZhi, 2)
                     If Not (SavePeiZhi(j, k).Name Is Nothing) And SaveModuleNum(j, k) > 0 Then
                         If DebugMode = True Then
