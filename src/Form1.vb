@@ -141,14 +141,13 @@ Public Class Form1
 
     Private Sub BgW_ReadDB_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BgW_ReadDB.DoWork
         Dim SqlCon As SQLite.SQLiteConnection = New SQLite.SQLiteConnection
-        Dim SqlCmd As SQLite.SQLiteCommand = New SQLite.SQLiteCommand
+        Dim SqlCmd As SQLite.SQLiteCommand
         Dim SqlReader As SQLite.SQLiteDataReader = Nothing
         Dim SqlTransaction As SQLite.SQLiteTransaction = Nothing
         Dim SqlStr, ConStr As String
         Dim TableStr As String = ""
         Dim Num As Integer = 0
-        Dim TempModule As ModuleVar.ModuleStruct
-        TempModule.Name = ""
+        Dim RowModule As ModuleVar.ModuleStruct
 
         '数据库文件路径
         ConStr = "Data Source  = " + Application.StartupPath + "\SiemensPLC.db;Password='<DB_PASSWORD>'"
@@ -180,41 +179,41 @@ Public Class Form1
 
                 Num = 0
                 While SqlReader.Read
-                    TempModule = New ModuleVar.ModuleStruct
-                    TempModule.Name = SqlReader("Name").ToString()
-                    TempModule.Price = SqlReader("Price")
+                    RowModule = New ModuleVar.ModuleStruct
+                    RowModule.Name = SqlReader("Name").ToString()
+                    RowModule.Price = SqlReader("Price")
 
-                    TempModule.PowerType = SqlReader("PowerType").ToString()
-                    TempModule.MaxExtenModule = SqlReader("MaxExtenModule")
-                    TempModule.MaxSB = SqlReader("MaxSB")
-                    TempModule.MaxChildren = SqlReader("MaxChildren")
+                    RowModule.PowerType = SqlReader("PowerType").ToString()
+                    RowModule.MaxExtenModule = SqlReader("MaxExtenModule")
+                    RowModule.MaxSB = SqlReader("MaxSB")
+                    RowModule.MaxChildren = SqlReader("MaxChildren")
 
-                    TempModule.DINum = SqlReader("DINum")
-                    TempModule.DONum = SqlReader("DONum")
-                    TempModule.DOType = SqlReader("DOType")
-                    TempModule.MaxDIDONum = SqlReader("MaxDIDONum")
+                    RowModule.DINum = SqlReader("DINum")
+                    RowModule.DONum = SqlReader("DONum")
+                    RowModule.DOType = SqlReader("DOType")
+                    RowModule.MaxDIDONum = SqlReader("MaxDIDONum")
 
-                    TempModule.MaxAIAONum = SqlReader("MaxAIAONum")
-                    TempModule.AINum = SqlReader("AINum")
-                    TempModule.AI_UNum = SqlReader("AI_UNum")
-                    TempModule.AI_INum = SqlReader("AI_INum")
-                    TempModule.AI_RNum = SqlReader("AI_RNum")
-                    TempModule.AI_RTDNum = SqlReader("AI_RTDNum")
-                    TempModule.AI_TCNum = SqlReader("AI_TCNum")
-                    TempModule.AIGroupNum = SqlReader("AIGroupNum")
-                    TempModule.AONum = SqlReader("AONum")
-                    TempModule.AOGroupNum = SqlReader("AOGroupNum")
+                    RowModule.MaxAIAONum = SqlReader("MaxAIAONum")
+                    RowModule.AINum = SqlReader("AINum")
+                    RowModule.AI_UNum = SqlReader("AI_UNum")
+                    RowModule.AI_INum = SqlReader("AI_INum")
+                    RowModule.AI_RNum = SqlReader("AI_RNum")
+                    RowModule.AI_RTDNum = SqlReader("AI_RTDNum")
+                    RowModule.AI_TCNum = SqlReader("AI_TCNum")
+                    RowModule.AIGroupNum = SqlReader("AIGroupNum")
+                    RowModule.AONum = SqlReader("AONum")
+                    RowModule.AOGroupNum = SqlReader("AOGroupNum")
 
-                    TempModule.RS485Num = SqlReader("RS485Num")
-                    TempModule.TCPNum = SqlReader("TCPNum")
-                    TempModule.OrderID = SqlReader("OrderID")
+                    RowModule.RS485Num = SqlReader("RS485Num")
+                    RowModule.TCPNum = SqlReader("TCPNum")
+                    RowModule.OrderID = SqlReader("OrderID")
                     Select Case i
                         Case 0
-                            SmartCPU(Num) = TempModule
+                            SmartCPU(Num) = RowModule
                         Case 1
-                            SmartModule(Num) = TempModule
+                            SmartModule(Num) = RowModule
                         Case 2
-                            SmartSB(Num) = TempModule
+                            SmartSB(Num) = RowModule
                     End Select
                     Num += 1
                 End While
@@ -237,42 +236,42 @@ Public Class Form1
 
                 Num = 0
                 While SqlReader.Read
-                    TempModule = New ModuleVar.ModuleStruct
-                    TempModule.Name = SqlReader("Name").ToString()
-                    TempModule.Price = SqlReader("Price")
+                    RowModule = New ModuleVar.ModuleStruct
+                    RowModule.Name = SqlReader("Name").ToString()
+                    RowModule.Price = SqlReader("Price")
 
-                    TempModule.PowerType = SqlReader("PowerType").ToString()
-                    TempModule.MaxExtenModule = SqlReader("MaxExtenModule")
-                    TempModule.MaxSB = SqlReader("MaxSB")
-                    TempModule.MaxChildren = SqlReader("MaxChildren")
+                    RowModule.PowerType = SqlReader("PowerType").ToString()
+                    RowModule.MaxExtenModule = SqlReader("MaxExtenModule")
+                    RowModule.MaxSB = SqlReader("MaxSB")
+                    RowModule.MaxChildren = SqlReader("MaxChildren")
 
-                    TempModule.DINum = SqlReader("DINum")
-                    TempModule.DONum = SqlReader("DONum")
-                    TempModule.DOType = SqlReader("DOType")
-                    TempModule.MaxDIDONum = SqlReader("MaxDIDONum")
+                    RowModule.DINum = SqlReader("DINum")
+                    RowModule.DONum = SqlReader("DONum")
+                    RowModule.DOType = SqlReader("DOType")
+                    RowModule.MaxDIDONum = SqlReader("MaxDIDONum")
 
-                    TempModule.MaxAIAONum = SqlReader("MaxAIAONum")
-                    TempModule.AINum = SqlReader("AINum")
-                    TempModule.AI_UNum = SqlReader("AI_UNum")
-                    TempModule.AI_INum = SqlReader("AI_INum")
-                    TempModule.AI_RNum = SqlReader("AI_RNum")
-                    TempModule.AI_RTDNum = SqlReader("AI_RTDNum")
-                    TempModule.AI_TCNum = SqlReader("AI_TCNum")
-                    TempModule.AIGroupNum = SqlReader("AIGroupNum")
-                    TempModule.AONum = SqlReader("AONum")
-                    TempModule.AOGroupNum = SqlReader("AOGroupNum")
+                    RowModule.MaxAIAONum = SqlReader("MaxAIAONum")
+                    RowModule.AINum = SqlReader("AINum")
+                    RowModule.AI_UNum = SqlReader("AI_UNum")
+                    RowModule.AI_INum = SqlReader("AI_INum")
+                    RowModule.AI_RNum = SqlReader("AI_RNum")
+                    RowModule.AI_RTDNum = SqlReader("AI_RTDNum")
+                    RowModule.AI_TCNum = SqlReader("AI_TCNum")
+                    RowModule.AIGroupNum = SqlReader("AIGroupNum")
+                    RowModule.AONum = SqlReader("AONum")
+                    RowModule.AOGroupNum = SqlReader("AOGroupNum")
 
-                    TempModule.RS485Num = SqlReader("RS485Num")
-                    TempModule.TCPNum = SqlReader("TCPNum")
-                    TempModule.OrderID = SqlReader("OrderID")
+                    RowModule.RS485Num = SqlReader("RS485Num")
+                    RowModule.TCPNum = SqlReader("TCPNum")
+                    RowModule.OrderID = SqlReader("OrderID")
 
                     Select Case i
                         Case 0
-                            S71200CPU(Num) = TempModule
+                            S71200CPU(Num) = RowModule
                         Case 1
-                            S71200Module(Num) = TempModule
+                            S71200Module(Num) = RowModule
                         Case 2
-                            S71200SB(Num) = TempModule
+                            S71200SB(Num) = RowModule
                     End Select
                     Num += 1
                 End While
@@ -295,40 +294,40 @@ Public Class Form1
 
                 Num = 0
                 While SqlReader.Read
-                    TempModule = New ModuleVar.ModuleStruct
-                    TempModule.Name = SqlReader("Name").ToString()
-                    TempModule.Price = SqlReader("Price")
+                    RowModule = New ModuleVar.ModuleStruct
+                    RowModule.Name = SqlReader("Name").ToString()
+                    RowModule.Price = SqlReader("Price")
 
-                    TempModule.PowerType = SqlReader("PowerType").ToString()
-                    TempModule.MaxExtenModule = SqlReader("MaxExtenModule")
-                    TempModule.MaxSB = SqlReader("MaxSB")
-                    TempModule.MaxChildren = SqlReader("MaxChildren")
+                    RowModule.PowerType = SqlReader("PowerType").ToString()
+                    RowModule.MaxExtenModule = SqlReader("MaxExtenModule")
+                    RowModule.MaxSB = SqlReader("MaxSB")
+                    RowModule.MaxChildren = SqlReader("MaxChildren")
 
-                    TempModule.DINum = SqlReader("DINum")
-                    TempModule.DONum = SqlReader("DONum")
-                    TempModule.DOType = SqlReader("DOType")
-                    TempModule.MaxDIDONum = SqlReader("MaxDIDONum")
+                    RowModule.DINum = SqlReader("DINum")
+                    RowModule.DONum = SqlReader("DONum")
+                    RowModule.DOType = SqlReader("DOType")
+                    RowModule.MaxDIDONum = SqlReader("MaxDIDONum")
 
-                    TempModule.MaxAIAONum = SqlReader("MaxAIAONum")
-                    TempModule.AINum = SqlReader("AINum")
-                    TempModule.AI_UNum = SqlReader("AI_UNum")
-                    TempModule.AI_INum = SqlReader("AI_INum")
-                    TempModule.AI_RNum = SqlReader("AI_RNum")
-                    TempModule.AI_RTDNum = SqlReader("AI_RTDNum")
-                    TempModule.AI_TCNum = SqlReader("AI_TCNum")
-                    TempModule.AIGroupNum = SqlReader("AIGroupNum")
-                    TempModule.AONum = SqlReader("AONum")
-                    TempModule.AOGroupNum = SqlReader("AOGroupNum")
+                    RowModule.MaxAIAONum = SqlReader("MaxAIAONum")
+                    RowModule.AINum = SqlReader("AINum")
+                    RowModule.AI_UNum = SqlReader("AI_UNum")
+                    RowModule.AI_INum = SqlReader("AI_INum")
+                    RowModule.AI_RNum = SqlReader("AI_RNum")
+                    RowModule.AI_RTDNum = SqlReader("AI_RTDNum")
+                    RowModule.AI_TCNum = SqlReader("AI_TCNum")
+                    RowModule.AIGroupNum = SqlReader("AIGroupNum")
+                    RowModule.AONum = SqlReader("AONum")
+                    RowModule.AOGroupNum = SqlReader("AOGroupNum")
 
-                    TempModule.RS485Num = SqlReader("RS485Num")
-                    TempModule.TCPNum = SqlReader("TCPNum")
-                    TempModule.OrderID = SqlReader("OrderID")
+                    RowModule.RS485Num = SqlReader("RS485Num")
+                    RowModule.TCPNum = SqlReader("TCPNum")
+                    RowModule.OrderID = SqlReader("OrderID")
 
                     Select Case i
                         Case 0
-                            S71500CPU(Num) = TempModule
+                            S71500CPU(Num) = RowModule
                         Case 1
-                            S71500Module(Num) = TempModule
+                            S71500Module(Num) = RowModule
                     End Select
                     Num += 1
                 End While
@@ -784,16 +783,16 @@ Public Class Form1
     End Sub
 
     Private Sub Timer_Refresh_Tick(sender As Object, e As EventArgs) Handles Timer_Refresh.Tick
-        Dim DebugStr As String = ""
+        Dim IndexStr As String = ""
 
         ' These labels show the worker's counters and loop indexes. They are read while the search
         ' runs and are only for display.
         ToolStripStatusLabel1.Text = SavePeiZhi_DIDO_Num.ToString + "|" + SavePeiZhi_AIAO_Num.ToString + "|" + SavePeiZhi_Num.ToString + "|"
         ToolStripStatusLabel2.Text = For_Count.ToString + "/" + For_Count_Total.ToString
-        DebugStr = I_Index_DI0.ToString + ". " + I_Index_DI1.ToString + ". " + I_Index_DO0.ToString + ". " + I_Index_DO1.ToString + ".-- "
-        DebugStr = DebugStr + I_Index_0.ToString + ". " + I_Index_1.ToString + ". " + I_Index_2.ToString + ". " + I_Index_3.ToString + ". " + I_Index_4.ToString + ". " + I_Index_5.ToString + ". "
-        DebugStr = DebugStr + I_Index_6.ToString + ". " + I_Index_7.ToString + ". " + I_Index_8.ToString + ". " + I_Index_9.ToString
-        ToolStripStatusLabel3.Text = DebugStr
+        IndexStr = I_Index_DI0.ToString + ". " + I_Index_DI1.ToString + ". " + I_Index_DO0.ToString + ". " + I_Index_DO1.ToString + ".-- "
+        IndexStr = IndexStr + I_Index_0.ToString + ". " + I_Index_1.ToString + ". " + I_Index_2.ToString + ". " + I_Index_3.ToString + ". " + I_Index_4.ToString + ". " + I_Index_5.ToString + ". "
+        IndexStr = IndexStr + I_Index_6.ToString + ". " + I_Index_7.ToString + ". " + I_Index_8.ToString + ". " + I_Index_9.ToString
+        ToolStripStatusLabel3.Text = IndexStr
         If ZhuCe = True Then
             ToolStripStatusLabel4.Text = "软件已注册，感谢使用！"
         Else
