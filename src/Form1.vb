@@ -886,7 +886,7 @@ Public Class Form1
 
         Dim strpath As String
         Dim hwrequest As System.Net.HttpWebRequest
-        Dim hwresponse As System.Net.HttpWebResponse
+        Dim hwresponse As System.Net.HttpWebResponse = Nothing
         strpath = My.Settings.VersionURL
         Dim checkUri As Uri = New Uri(strpath)
         ' URLContent starts with one empty element. If the request fails, UBound stays 0 and the
