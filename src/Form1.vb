@@ -347,7 +347,6 @@ Public Class Form1
 
             SqlTransaction.Commit()
             SqlCmd.Dispose()
-            SqlCon.Close()
 
         Catch ex As Exception
             If SqlTransaction IsNot Nothing Then SqlTransaction.Rollback()
